@@ -89,7 +89,9 @@ Public Class NetLiveUpdateTests
     Private Shared Sub PressOK()
         Dim button As String = WaitForWindow("OK")
         Xdotool("mousemove", "--window", button, "5", "5", "click", "1")
-        While Xdotool("search", "--name", "^OK$").Contains(button)
+        Dim clock As Stopwatch = Stopwatch.StartNew()
+        While Xdotool("search", "--name", "^OK$").Split(vbLf).Contains(button)
+            Assert.True(clock.Elapsed < TimeSpan.FromSeconds(30), "the message box stays open")
             Threading.Thread.Sleep(100)
         End While
     End Sub
