@@ -87,6 +87,7 @@ Public Class frmNetLiveUpdate
         Else
             ' Ci sono stati errori, termina la procedura e effettua il ROLLBACK
             MsgBox("Errore aggiornamento Software!", MsgBoxStyle.Critical)
+            If System.IO.File.Exists(v_ApplicationCopy) Then System.IO.File.Delete(v_ApplicationName) ' Elimina la copia incompleta
             System.IO.File.Move(v_ApplicationCopy, v_ApplicationName)
         End If
 

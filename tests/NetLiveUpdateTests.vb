@@ -11,6 +11,7 @@ Public Class NetLiveUpdateTests
 
     Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private m_App As Process
+    Private m_FileSizeLimit As String = "unlimited" ' KiB that a file the program writes may grow to
 
     Public Sub New()
         Dim source As String = Path.Combine(AppContext.BaseDirectory, "app")
@@ -59,9 +60,16 @@ Public Class NetLiveUpdateTests
         Assert.Equal("2.0.0.0" & vbLf, System.IO.File.ReadAllText(log))
     End Sub
 
-    <Fact>
-    Public Sub FailedUpdatePutsBackupBack()
-        System.IO.File.Delete(InFolder("download", "DemoApp.exe"))
+    ' The copy fails before it makes the new file (no download), or after it (a full disk)
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub FailedUpdatePutsBackupBack(diskFull As Boolean)
+        If diskFull Then
+            m_FileSizeLimit = "1"
+        Else
+            System.IO.File.Delete(InFolder("download", "DemoApp.exe"))
+        End If
         Start("DemoApp.exe")
         PressOK() ' the error
         PressOK() ' "Errore aggiornamento Software!"
@@ -72,8 +80,10 @@ Public Class NetLiveUpdateTests
     End Sub
 
     Private Sub Start(ParamArray args() As String)
-        Dim info As New ProcessStartInfo("mono") With {.WorkingDirectory = m_Folder}
-        info.ArgumentList.Add("NetLiveUpdate.exe")
+        Dim info As New ProcessStartInfo("bash") With {.WorkingDirectory = m_Folder}
+        info.ArgumentList.Add("-c")
+        info.ArgumentList.Add("trap '' XFSZ; ulimit -f " & m_FileSizeLimit & " && exec mono NetLiveUpdate.exe ""$@""")
+        info.ArgumentList.Add("bash")
         For Each arg As String In args
             info.ArgumentList.Add(arg)
         Next
